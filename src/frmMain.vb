@@ -1041,7 +1041,7 @@ Public Class frmMain
                 ' Date parts are not zero-padded, so different times can produce the same name.
                 ' CopyFile does not overwrite by default, so an existing backup name or a missing
                 ' data file throws. The catch then skips the write below.
-                sFile = "data_" & Year(dBDatum) & Month(dBDatum) & Day(dBDatum) & "_" & Hour(dBDatum) & Minute(dBDatum) & Second(dBDatum) & ".txt"
+                sFile = "data_" & Year(dBDatum) & Month(dBDatum) & DateAndTime.Day(dBDatum) & "_" & Hour(dBDatum) & Minute(dBDatum) & Second(dBDatum) & ".txt"
                 sFile = mIO.psPathmaker(My.Application.Info.DirectoryPath, sFile)
                 My.Computer.FileSystem.CopyFile(mIO.psDataPath, sFile)
             End If

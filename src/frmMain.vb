@@ -355,8 +355,8 @@ Public Class frmMain
                 ' ID is the array index that the click and mouse events report back. Tag is the
                 ' note's 1-based position in myMapNotes. Handlers must not mix the two.
                 .ID = LabelPos
-                .Height = tSettings.xButSize
-                .Width = tSettings.yButSize
+                .Height = tSettings.yButSize
+                .Width = tSettings.xButSize
                 .FaceUp = False
                 .BackColor = lClr
                 If tSettings.bBorder Then
@@ -1007,7 +1007,7 @@ Public Class frmMain
                 Next
                 ' Zones are added in file order, so combo index + 1 equals myMaps.Position.
                 ' cboZones_SelectedIndexChanged relies on this.
-                myMaps.Add(sMapName, sMapFile, dHSouth, dLSouth, dHWest, dLWest)
+                myMaps.Add(sMapName, sMapFile, dLWest, dHWest, dLSouth, dHSouth)
                 cboZones.Items.Add(sMapName)
             End While
             ' Setting SelectedIndex raises SelectedIndexChanged, which loads the image and draws

@@ -1352,6 +1352,7 @@ Public Class frmMain
                 .psLabel = myMapNotes.Label
                 .psLabelENG = myMapNotes.LabelENG
                 .myMaps = myMaps
+                .piMapType = myMapNotes.MapType
                 If tSettings.lDispMode = 1 Then
                     .TopMost = True
                 Else

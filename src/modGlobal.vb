@@ -126,6 +126,7 @@ Public Module modGlobal
         Dim oIO As New clsIO
         Try
             If INIAccess.INIRead(oIO.psIniPath(), frm.Name, "Width", "") <> "" Then
+                frm.StartPosition = FormStartPosition.Manual
                 frm.Left = Val(INIAccess.INIRead(oIO.psIniPath(), frm.Name, "Left", frm.Left))
                 frm.Top = Val(INIAccess.INIRead(oIO.psIniPath(), frm.Name, "Top", frm.Top))
                 frm.Width = Val(INIAccess.INIRead(oIO.psIniPath(), frm.Name, "Width", frm.Width))

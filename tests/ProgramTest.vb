@@ -44,8 +44,8 @@ Public MustInherit Class ProgramTest
     End Function
 
     ''' <summary>
-    ''' Closes the main form as the user does (it saves on closing) and drops the dialogs, so the
-    ''' next StartProgram is a new start.
+    ''' Closes the main form as the user does (it saves on closing) and drops the dialogs and the
+    ''' shared settings, so the next StartProgram is a new start.
     ''' </summary>
     Protected Sub CloseProgram()
         If oMain IsNot Nothing AndAlso Not oMain.IsDisposed Then oMain.Close()
@@ -54,6 +54,7 @@ Public MustInherit Class ProgramTest
         Forms.frmImport = Nothing
         Forms.frmSettings = Nothing
         Forms.Info = Nothing
+        tSettings = New TYP_SETTINGS
     End Sub
 
     ''' <summary>

@@ -140,4 +140,30 @@ Public Class ViewTests
         IO.File.Delete(sLog)
     End Sub
 
+    <Fact>
+    Public Sub DraggingAnIndoorMarker_MovesItsNote_UnlessLocked()
+        StartProgram()
+        oMain.IndoorToolStripMenuItem.PerformClick()
+        oMain.cboZones.SelectedItem = "Gasthaus"
+
+        Drag(Marker("Wirt"), 300, 200)
+        Raise(Marker("Wirt"), "OnClick", EventArgs.Empty)
+        Assert.Equal("Wirt (NPC)" & vbCrLf & "50.0% / 50.0%", oMain.lblInfoName.Text)
+
+        oMain.SperrenToolStripMenuItem.PerformClick()
+        Drag(Marker("Wirt"), 60, 40)
+        Assert.Equal(New Point(300, 200), Marker("Wirt").Location)
+    End Sub
+
+    ''' <summary>
+    ''' Drags a marker by its corner until that corner stands at x/y of the picture.
+    ''' </summary>
+    Private Sub Drag(ByVal oMarker As PictureBoxClass, ByVal x As Integer, ByVal y As Integer)
+        Raise(oMarker, "OnMouseDown", New MouseEventArgs(MouseButtons.Left, 1, 0, 0, 0))
+        Cursor.Position = New Point(oMain.Left + oMain.MapView.Left + oMain.pbMap.Left + x, _
+                                    oMain.Top + oMain.MapView.Top + oMain.pbMap.Top + oMain.Height - oMain.ClientSize.Height + y)
+        Raise(oMarker, "OnMouseMove", New MouseEventArgs(MouseButtons.Left, 0, 0, 0, 0))
+        Raise(oMarker, "OnMouseUp", New MouseEventArgs(MouseButtons.Left, 1, 0, 0, 0))
+    End Sub
+
 End Class

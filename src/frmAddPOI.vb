@@ -19,7 +19,9 @@ Public Class frmAddPOI
 
     ''' <summary>
     ''' Load runs only once for the reused instance, so the controls are filled each time the
-    ''' dialog becomes visible.
+    ''' dialog becomes visible. Ok and Abbrechen end it through DialogResult, which hides it as
+    ''' Me.Hide does: under Mono, Me.Hide in a dialog opened from a context menu leaves the main
+    ''' window without input.
     ''' </summary>
     Private Sub frmAddPOI_VisibleChanged(ByVal sender As Object, ByVal e As System.EventArgs) Handles Me.VisibleChanged
         Dim iLoop As Long
@@ -60,7 +62,7 @@ Public Class frmAddPOI
             pdWest = Val(txtWest.Text)
             If cboType.SelectedIndex > -1 Then plType = tMapTypes(cboType.SelectedIndex + 1).lID
             pbAccepted = True
-            Me.Hide()
+            Me.DialogResult = DialogResult.OK
         Catch
             gErrorHandling(Err.Number, Err.Description, "btnOk_Click")
         End Try
@@ -68,7 +70,7 @@ Public Class frmAddPOI
 
     Private Sub btnCancel_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnCancel.Click
         pbAccepted = False
-        Me.Hide()
+        Me.DialogResult = DialogResult.Cancel
     End Sub
 
 End Class

@@ -145,7 +145,7 @@ Public MustInherit Class ProgramTest
                 IO.File.Delete(sFile)
             Next
         End Try
-        Assert.Empty(sMessages)
+        Assert.True(sMessages.Count = 0, String.Join(vbCrLf, sMessages))
     End Sub
 
 End Class

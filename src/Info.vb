@@ -26,7 +26,8 @@ Public Class Info
     End Sub
 
     Private Sub btnOk_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnOk.Click
-        ' Hides instead of closing, so the same form instance can be shown again.
-        Me.Hide()
+        ' Hides instead of closing, so the same form instance can be shown again. Ending the dialog
+        ' through DialogResult hides it too; Me.Hide left the main window without input under Mono.
+        Me.DialogResult = DialogResult.OK
     End Sub
 End Class

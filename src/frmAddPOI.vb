@@ -20,8 +20,7 @@ Public Class frmAddPOI
     ''' <summary>
     ''' Load runs only once for the reused instance, so the controls are filled each time the
     ''' dialog becomes visible. Ok and Abbrechen end it through DialogResult, which hides it as
-    ''' Me.Hide does: under Mono, Me.Hide in a dialog opened from a context menu leaves the main
-    ''' window without input.
+    ''' Me.Hide does; under Mono, Me.Hide left the main window without input.
     ''' </summary>
     Private Sub frmAddPOI_VisibleChanged(ByVal sender As Object, ByVal e As System.EventArgs) Handles Me.VisibleChanged
         Dim iLoop As Long

@@ -1,6 +1,6 @@
 ''' <summary>
 ''' Adds the notes of another notes file to myMapNotes. The caller reuses one hidden instance and
-''' redraws when pbAccepted is set.
+''' redraws when pbAccepted is set. Like frmAddPOI, it ends through DialogResult, which hides it.
 ''' </summary>
 Public Class frmImport
 
@@ -27,12 +27,12 @@ Public Class frmImport
         ' by ReadMapNotesData.
         ReadMapNotesData(txtFile.Text, myMapNotes)
         pbAccepted = True
-        Me.Hide()
+        Me.DialogResult = DialogResult.OK
     End Sub
 
     Private Sub btnCancel_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnCancel.Click
         pbAccepted = False
-        Me.Hide()
+        Me.DialogResult = DialogResult.Cancel
     End Sub
 
 End Class

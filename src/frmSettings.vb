@@ -9,8 +9,9 @@ Public Class frmSettings
         pbAccepted = True
 
         SaveSettings()
-        ' The dialog is hidden, not closed, so the caller can still read pbAccepted.
-        Me.Hide()
+        ' The dialog is hidden, not closed, so the caller can still read pbAccepted. Ending it through
+        ' DialogResult hides it too; Me.Hide left the main window without input under Mono.
+        Me.DialogResult = DialogResult.OK
     End Sub
 
     Private Sub SaveSettings()
@@ -125,7 +126,7 @@ Public Class frmSettings
 
     Private Sub btnCancel_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnCancel.Click
         pbAccepted = False
-        Me.Hide()
+        Me.DialogResult = DialogResult.Cancel
     End Sub
 
     Private Sub cboTyp_SelectedIndexChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles cboTyp.SelectedIndexChanged

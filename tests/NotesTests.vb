@@ -83,6 +83,25 @@ Public Class NotesTests
     End Sub
 
     <Fact>
+    Public Sub EditNote_OfAnIndoorNoteLabelsItsPositionAsPercentages()
+        StartProgram()
+        oMain.IndoorToolStripMenuItem.PerformClick()
+        oMain.cboZones.SelectedItem = "Gasthaus"
+        Row("Wirt").Selected = True
+        Dim sStart As String = ""
+        WhenShown(Forms.frmAddPOI, Sub()
+                                       With Forms.frmAddPOI
+                                           sStart = .lblWest.Text & "=" & .txtWest.Text & " " & .lblSouth.Text & "=" & .txtSouth.Text
+                                           .btnCancel.PerformClick()
+                                       End With
+                                   End Sub)
+
+        oMain.BearbeitenToolStripMenuItem.PerformClick()
+
+        Assert.Equal("x (%)=25 y (%)=40", sStart)
+    End Sub
+
+    <Fact>
     Public Sub DeleteNote_AfterYesRemovesItsRowAndMarker()
         StartProgram()
         Row("Bürgermeister").Selected = True

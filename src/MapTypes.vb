@@ -76,43 +76,43 @@ Public Class MapTypes
 
         ReDim tCrafter(6)
 
-        tMerchants(1).lID = 101L
-        tMerchants(1).sName = "Knecht (Novize)"
+        tCrafter(1).lID = 101L
+        tCrafter(1).sName = "Knecht (Novize)"
 
-        tMerchants(2).lID = 102L
-        tMerchants(2).sName = "Knecht (Experte)"
+        tCrafter(2).lID = 102L
+        tCrafter(2).sName = "Knecht (Experte)"
 
-        tMerchants(3).lID = 103L
-        tMerchants(3).sName = "Kesselflicker (Novize)"
+        tCrafter(3).lID = 103L
+        tCrafter(3).sName = "Kesselflicker (Novize)"
 
-        tMerchants(4).lID = 104L
-        tMerchants(4).sName = "Kesselflicker (Experte)"
+        tCrafter(4).lID = 104L
+        tCrafter(4).sName = "Kesselflicker (Experte)"
 
-        tMerchants(5).lID = 105L
-        tMerchants(5).sName = "Koch (Novize)"
+        tCrafter(5).lID = 105L
+        tCrafter(5).sName = "Koch (Novize)"
 
-        tMerchants(6).lID = 106L
-        tMerchants(6).sName = "Koch (Experte)"
+        tCrafter(6).lID = 106L
+        tCrafter(6).sName = "Koch (Experte)"
 
         ReDim tTrainer(6)
 
-        tMerchants(1).lID = 101L
-        tMerchants(1).sName = "Knecht (Novize)"
+        tTrainer(1).lID = 101L
+        tTrainer(1).sName = "Knecht (Novize)"
 
-        tMerchants(2).lID = 102L
-        tMerchants(2).sName = "Knecht (Experte)"
+        tTrainer(2).lID = 102L
+        tTrainer(2).sName = "Knecht (Experte)"
 
-        tMerchants(3).lID = 103L
-        tMerchants(3).sName = "Kesselflicker (Novize)"
+        tTrainer(3).lID = 103L
+        tTrainer(3).sName = "Kesselflicker (Novize)"
 
-        tMerchants(4).lID = 104L
-        tMerchants(4).sName = "Kesselflicker (Experte)"
+        tTrainer(4).lID = 104L
+        tTrainer(4).sName = "Kesselflicker (Experte)"
 
-        tMerchants(5).lID = 105L
-        tMerchants(5).sName = "Koch (Novize)"
+        tTrainer(5).lID = 105L
+        tTrainer(5).sName = "Koch (Novize)"
 
-        tMerchants(6).lID = 106L
-        tMerchants(6).sName = "Koch (Experte)"
+        tTrainer(6).lID = 106L
+        tTrainer(6).sName = "Koch (Experte)"
 
     End Sub
 #End Region

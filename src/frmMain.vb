@@ -887,8 +887,13 @@ Public Class frmMain
     Private Sub RedrawPos()
         Dim I As Long = 0
         Dim sText As String = ""
+        Dim lSpotNote As Long = 0
         Try
-
+            ' The rebuild gives the markers new indices, so the highlighted marker's note is kept
+            ' and PB(0).Tag is pointed at that note's new marker below, or 0 if it is not drawn.
+            I = Val(PB(0).Tag)
+            If I > 0 Then lSpotNote = Val(PB(I).Tag)
+            PB(0).Tag = 0
 
             ' The map is hidden while markers are rebuilt, so the child controls are not painted
             ' one by one. It is shown again on the error path too.
@@ -934,6 +939,9 @@ Public Class frmMain
                     End If
                 Next
             End If
+            For I = 1 To UBound(PB)
+                If lSpotNote > 0 And Val(PB(I).Tag) = lSpotNote Then PB(0).Tag = I
+            Next
             pbMap.Visible = True
         Catch ex As Exception
             pbMap.Visible = True

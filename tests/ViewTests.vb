@@ -80,6 +80,19 @@ Public Class ViewTests
     End Sub
 
     <Fact>
+    Public Sub Zoom_AfterAFilterChange_KeepsTheHighlightOnItsNote()
+        StartProgram()
+        Raise(Marker("Bürgermeister"), "OnClick", EventArgs.Empty)
+        oMain.chkT1.Checked = False
+
+        Raise(oMain, "OnKeyDown", New KeyEventArgs(Keys.Add))
+
+        Dim oMarker As PictureBoxClass = Marker("Bürgermeister")
+        Dim oFrame As PictureBoxClass = oMain.pbMap.Controls.OfType(Of PictureBoxClass).Single(Function(p) p.ID = 0)
+        Assert.Equal(New Point(oMarker.Left - 2, oMarker.Top - 2), oFrame.Location)
+    End Sub
+
+    <Fact>
     Public Sub DoubleClickOnTheMap_SwitchesToTheCompactViewAndBack()
         StartProgram()
 

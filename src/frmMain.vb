@@ -1046,12 +1046,12 @@ Public Class frmMain
 
             If tSettings.bMakeBackup Then
                 dBDatum = Now()
-                ' Date parts are not zero-padded, so different times can produce the same name.
-                ' CopyFile does not overwrite by default, so an existing backup name or a missing
-                ' data file throws. The catch then skips the write below.
-                sFile = "data_" & Year(dBDatum) & Month(dBDatum) & DateAndTime.Day(dBDatum) & "_" & Hour(dBDatum) & Minute(dBDatum) & Second(dBDatum) & ".txt"
+                ' Date parts are zero-padded, so each second has its own name. A save in the same
+                ' second as the last one keeps that second's first backup. CopyFile does not
+                ' overwrite, so a missing data file throws, and the catch then skips the write below.
+                sFile = "data_" & Format(dBDatum, "yyyyMMdd_HHmmss") & ".txt"
                 sFile = mIO.psPathmaker(My.Application.Info.DirectoryPath, sFile)
-                My.Computer.FileSystem.CopyFile(mIO.psDataPath, sFile)
+                If Not My.Computer.FileSystem.FileExists(sFile) Then My.Computer.FileSystem.CopyFile(mIO.psDataPath, sFile)
             End If
 
             ' The data file is rewritten in full with every note, not appended to.

@@ -132,10 +132,9 @@ Public Class NotesTests
 
         Dim sBackups() As String = IO.Directory.GetFiles(IO.Path.GetDirectoryName(oIO.psDataPath()), "data_*.txt")
         Assert.Equal(sShipped, IO.File.ReadAllText(Assert.Single(sBackups)))
+        Assert.Matches("^data_\d{8}_\d{6}\.txt$", IO.Path.GetFileName(sBackups(0)))
         Assert.Contains("30.1;65.4;2;Bürgermeister;Mayor;Erste Zeile|Zweite Zeile;0;" & vbCrLf, IO.File.ReadAllText(oIO.psDataPath()))
-        ' Each save from here on, closing included, would back up under the same name.
-        INIAccess.INIWrite(oIO.psIniPath(), "Settings", "bMakeBackup", "0")
-        tSettings.bMakeBackup = False
+        ' Closing saves again, as a rule within the same second and so under the same backup name.
         CloseProgram()
         StartProgram()
         Raise(Marker("Bürgermeister"), "OnClick", EventArgs.Empty)

@@ -1023,6 +1023,8 @@ Public Class frmMain
             If cboZones.Items.Count > 0 Then cboZones.SelectedIndex = 0
         Catch ex As Exception
             gErrorHandling(Err.Number, Err.Description, "ReadMapData")
+        Finally
+            MyFileReader.Close()
         End Try
     End Sub
 
@@ -1425,6 +1427,11 @@ Public Class frmMain
                 dLat = e.X / pbMap.Width
                 dOLon = (myMaps.MaxWest - myMaps.MinWest) * dLat
                 dOLon = myMaps.MaxWest - dOLon
+                ' Indoor notes are percentages of the picture, as in Pos.
+                If tSettings.iMapMode = 1 Then
+                    dOLat = GetPercentPos(e.Y, pbMap.Height)
+                    dOLon = GetPercentPos(e.X, pbMap.Width)
+                End If
                 MapCaption(psLocToOutput(Math.Round(dOLat, 2), Math.Round(dOLon, 2), tSettings.iMapMode))
 
             End If
@@ -1460,12 +1467,14 @@ Public Class frmMain
                 RedrawMap()
                 FillPOI()
             Else
-                Dim cImage As System.Drawing.Image, sFilename As String = ""
+                Dim cImage As System.Drawing.Image, cOldImage As System.Drawing.Image = pbMap.Image, sFilename As String = ""
                 ' Indoor zone names are the file names without ".jpg", as filled by mFillZones.
                 ' The image path is rebuilt by appending the extension again.
                 sFilename = cboZones.Text & ".jpg"
                 cImage = System.Drawing.Image.FromFile(mIO.psPathmaker(mIO.psMapPath2, sFilename))
                 pbMap.Image = cImage
+                ' The previous indoor picture is released. The outdoor pictures stay in myMaps.
+                If cOldImage IsNot myMaps.MapImage Then cOldImage.Dispose()
                 pbMap.Width = pbMap.Image.Width
                 pbMap.Height = pbMap.Image.Height
                 If IsMapVisible() = False Then

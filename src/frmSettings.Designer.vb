@@ -34,7 +34,7 @@ Partial Class frmSettings
         Me.TabPage2 = New System.Windows.Forms.TabPage
         Me.chkMakeBackup = New System.Windows.Forms.CheckBox
         Me.chkAskBeforeSave = New System.Windows.Forms.CheckBox
-        Me.btnImport = New System.Windows.Forms.Button
+        Me.btnOk = New System.Windows.Forms.Button
         Me.btnCancel = New System.Windows.Forms.Button
         Me.ColorDialog = New System.Windows.Forms.ColorDialog
         Me.TabPage3 = New System.Windows.Forms.TabPage
@@ -201,14 +201,14 @@ Partial Class frmSettings
         Me.chkAskBeforeSave.Text = "Nachfragen beim Speichern"
         Me.chkAskBeforeSave.UseVisualStyleBackColor = True
         '
-        'btnImport
+        'btnOk
         '
-        Me.btnImport.Location = New System.Drawing.Point(3, 215)
-        Me.btnImport.Name = "btnImport"
-        Me.btnImport.Size = New System.Drawing.Size(69, 21)
-        Me.btnImport.TabIndex = 11
-        Me.btnImport.Text = "Ok"
-        Me.btnImport.UseVisualStyleBackColor = True
+        Me.btnOk.Location = New System.Drawing.Point(3, 215)
+        Me.btnOk.Name = "btnOk"
+        Me.btnOk.Size = New System.Drawing.Size(69, 21)
+        Me.btnOk.TabIndex = 11
+        Me.btnOk.Text = "Ok"
+        Me.btnOk.UseVisualStyleBackColor = True
         '
         'btnCancel
         '
@@ -245,7 +245,7 @@ Partial Class frmSettings
         Me.AutoScaleMode = System.Windows.Forms.AutoScaleMode.Font
         Me.ClientSize = New System.Drawing.Size(362, 239)
         Me.Controls.Add(Me.btnCancel)
-        Me.Controls.Add(Me.btnImport)
+        Me.Controls.Add(Me.btnOk)
         Me.Controls.Add(Me.TabSettings)
         Me.FormBorderStyle = System.Windows.Forms.FormBorderStyle.FixedDialog
         Me.MaximizeBox = False
@@ -275,7 +275,7 @@ Partial Class frmSettings
     Friend WithEvents TabPage2 As System.Windows.Forms.TabPage
     Friend WithEvents chkMakeBackup As System.Windows.Forms.CheckBox
     Friend WithEvents chkAskBeforeSave As System.Windows.Forms.CheckBox
-    Friend WithEvents btnImport As System.Windows.Forms.Button
+    Friend WithEvents btnOk As System.Windows.Forms.Button
     Friend WithEvents btnCancel As System.Windows.Forms.Button
     Friend WithEvents txtSpotWidth As System.Windows.Forms.TextBox
     Friend WithEvents txtSpotHeight As System.Windows.Forms.TextBox

@@ -5,7 +5,7 @@ Public Class frmSettings
     Dim CopyColors() As Color
 
 
-    Private Sub btnImport_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnImport.Click
+    Private Sub btnOk_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnOk.Click
         pbAccepted = True
 
         SaveSettings()

@@ -13,7 +13,7 @@ Public Class SettingsTests
                                              .ColorDialog.Color = Color.Orange
                                              WhenShown("Color", Sub(f) f.Controls.OfType(Of Button).First(Function(b) b.Text = "OK").PerformClick())
                                              .btnColor.PerformClick()
-                                             .btnImport.PerformClick()
+                                             .btnOk.PerformClick()
                                          End With
                                      End Sub)
         oMain.EinstellungenToolStripMenuItem1.PerformClick()

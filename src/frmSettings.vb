@@ -144,8 +144,7 @@ Public Class frmSettings
     Private Sub btnColor_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnColor.Click
         Dim iLoop As Long
         Try
-            ' A result of 1 is DialogResult.OK; anything else keeps the old colour.
-            If ColorDialog.ShowDialog() = 1 Then
+            If ColorDialog.ShowDialog() = DialogResult.OK Then
                 btnColor.BackColor = ColorDialog.Color
                 For iLoop = 1 To UBound(tMapTypes)
                     If tMapTypes(iLoop).sName = cboTyp.Items.Item(cboTyp.SelectedIndex) Then

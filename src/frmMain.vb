@@ -711,7 +711,7 @@ Public Class frmMain
         End Try
     End Sub
 
-    Private Sub pbMap_Click(ByVal sender As Object, ByVal e As EventArgs) Handles pbMap.Click, pbMap.Click
+    Private Sub pbMap_Click(ByVal sender As Object, ByVal e As EventArgs) Handles pbMap.Click
         If pbMap.Focused = False Then pbMap.Focus()
     End Sub
 

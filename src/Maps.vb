@@ -31,8 +31,7 @@ Public Class Maps
     End Sub
 
     Public Function MaxCount() As Long
-        ' Count is an Integer, widened to match Position's type.
-        MaxCount = CType(myMaps.Count, Long)
+        MaxCount = myMaps.Count
     End Function
 
     Public Property Position() As Long

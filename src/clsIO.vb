@@ -28,9 +28,9 @@ Public Class clsIO
     ''' <summary>
     ''' Folder of the indoor pictures, ending in a path separator so a file pattern can follow.
     ''' </summary>
-    Public ReadOnly Property psMapPath2() As String
+    Public ReadOnly Property psIndoorPath() As String
         Get
-            psMapPath2 = psPathmaker(My.Application.Info.DirectoryPath, "indoor") & IO.Path.DirectorySeparatorChar
+            psIndoorPath = psPathmaker(My.Application.Info.DirectoryPath, "indoor") & IO.Path.DirectorySeparatorChar
         End Get
     End Property
 

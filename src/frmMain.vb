@@ -1471,7 +1471,7 @@ Public Class frmMain
                 ' Indoor zone names are the file names without ".jpg", as filled by mFillZones.
                 ' The image path is rebuilt by appending the extension again.
                 sFilename = cboZones.Text & ".jpg"
-                cImage = System.Drawing.Image.FromFile(mIO.psPathmaker(mIO.psMapPath2, sFilename))
+                cImage = System.Drawing.Image.FromFile(mIO.psPathmaker(mIO.psIndoorPath, sFilename))
                 pbMap.Image = cImage
                 ' The previous indoor picture is released. The outdoor pictures stay in myMaps.
                 If cOldImage IsNot myMaps.MapImage Then cOldImage.Dispose()
@@ -1871,7 +1871,7 @@ Public Class frmMain
             If tSettings.iMapMode = 1 Then
                 ' Dir returns an empty string when no more files match. Names of four characters
                 ' or fewer are skipped so that the ".jpg" trim cannot fail.
-                sFName = Dir(mIO.psMapPath2 & "*.jpg")
+                sFName = Dir(mIO.psIndoorPath & "*.jpg")
                 Do While sFName <> "" And sFName <> Nothing
                     If Len(sFName) > 4 Then
                         cboZones.Items.Add(Strings.Left(sFName, Len(sFName) - 4))
